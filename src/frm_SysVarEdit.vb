@@ -2,7 +2,7 @@ Imports HomegearLib
 
 Public Class frm_SysVarEdit
     Private mName As String
-    Private mSysVarType As RPC.RPCVariableType = RPC.RPCVariableType.T_VOID
+    Private mSysVarType As RPC.RPCVariableType = RPC.RPCVariableType.rpcVoid
     Private mCurrentValue As Object = Nothing
     Private mNewValue As Object = Nothing
 
@@ -25,14 +25,14 @@ Public Class frm_SysVarEdit
         combBoolean.Visible = False
 
         Select Case mSysVarType
-            Case RPC.RPCVariableType.T_STRING
+            Case RPC.RPCVariableType.rpcString
                 lblSysVarType.Text = "String"
                 tbNewValue.Visible = True
                 lblCurrentValue.Text = mCurrentValue
                 tbNewValue.Text = mCurrentValue
                 tbNewValue.Focus()
 
-            Case RPC.RPCVariableType.T_BOOL
+            Case RPC.RPCVariableType.rpcBoolean
                 lblSysVarType.Text = "Boolean"
                 combBoolean.Visible = True
 
@@ -48,7 +48,7 @@ Public Class frm_SysVarEdit
 
                 combBoolean.Focus()
 
-            Case RPC.RPCVariableType.T_INTEGER
+            Case RPC.RPCVariableType.rpcInteger
                 lblSysVarType.Text = "Integer"
                 tbNewValue.Visible = True
                 ' The label shows grouping, e.g. 1234567 as "1,234,567", while the text box gets
@@ -57,7 +57,7 @@ Public Class frm_SysVarEdit
                 tbNewValue.Text = CInt(mCurrentValue).ToString
                 tbNewValue.Focus()
 
-            Case RPC.RPCVariableType.T_FLOAT
+            Case RPC.RPCVariableType.rpcFloat
                 lblSysVarType.Text = "Float"
                 tbNewValue.Visible = True
                 lblCurrentValue.Text = CDbl(mCurrentValue).ToString
@@ -88,16 +88,16 @@ Public Class frm_SysVarEdit
         ' Closing is blocked unless a branch accepts the input, so invalid numbers and unknown
         ' types keep the dialog open until Cancel.
         e.Cancel = True
-        If mSysVarType = RPC.RPCVariableType.T_STRING Then
+        If mSysVarType = RPC.RPCVariableType.rpcString Then
             mNewValue = tbNewValue.Text
             e.Cancel = False
 
-        ElseIf mSysVarType = RPC.RPCVariableType.T_BOOL Then
+        ElseIf mSysVarType = RPC.RPCVariableType.rpcBoolean Then
             ' Index 0 holds "true" in the designer's item list, so NewValue becomes a Boolean.
             mNewValue = combBoolean.SelectedIndex = 0
             e.Cancel = False
 
-        ElseIf mSysVarType = RPC.RPCVariableType.T_INTEGER Then
+        ElseIf mSysVarType = RPC.RPCVariableType.rpcInteger Then
             If Not IsNumeric(tbNewValue.Text) Then
                 MsgBox("Ungültige Ganzzahl / Invalid Integer Value", MsgBoxStyle.Critical, "Fehler / Error")
                 Exit Sub
@@ -107,7 +107,7 @@ Public Class frm_SysVarEdit
                 e.Cancel = False
             End If
 
-        ElseIf mSysVarType = RPC.RPCVariableType.T_FLOAT Then
+        ElseIf mSysVarType = RPC.RPCVariableType.rpcFloat Then
             If Not IsNumeric(tbNewValue.Text) Then
                 MsgBox("Ungültige Dezimalzahl / Invalid decimal Value", MsgBoxStyle.Critical, "Fehler / Error")
                 Exit Sub
