@@ -14,6 +14,9 @@ Public Class JobTests
             Assert.Equal("verbunden mit 127.0.0.1:" & s.Port, Ui.Run(Function() s.Main.TSLabelHomegearIP.Text))
             Assert.Equal("Homegear stand-in 0.1", Ui.Run(Function() s.Main.TSlblHomegearVersion.Text))
             Assert.Equal(4, Ui.Run(Function() s.Main.lvSysVar.Items.Count))
+            Dim texts = Ui.Run(Function() {s.Main.TCDevices.Text, s.Main.TCVariables.Text, s.Main.lvDevices.Columns(1).Text, s.Main.TSButtonLearn.Text,
+                                           s.Main.conMnuDeviceRename.Text, s.Main.conMnuDeviceToggleAESChannel4.Text, s.Main.conMnuSysVarDelete.Text})
+            Assert.Equal({"Geräte", "Systemvariablen", "Name", "Anlernen", "Umbenennen", "Kanal 4", "Löschen"}, texts)
             Assert.Equal("127.0.0.1", Ui.Settings.HomegearIP)
             Assert.Equal(s.Port, Ui.Settings.HomgearPort)
         End Using
