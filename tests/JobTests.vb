@@ -308,7 +308,7 @@ Public Class JobTests
             XmlRpc.Invoke("127.0.0.1", s.Port, "addDevice", "QEQ0678901")
             Ui.WaitFor(Function() s.Main.lvDevices.Items.Count = 5, "devices reloaded")
             XmlRpc.Invoke("127.0.0.1", s.Port, "enableEvent", "Nachtabsenkung", False)
-            Dim hg = CType(GetType(frmMain).GetProperty("mHG", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(s.Main), HomegearLib.Homegear)
+            Dim hg As HomegearLib.Homegear = s.Homegear
             Ui.WaitFor(Function() hg.TimedEvents.ContainsKey("Nachtabsenkung") AndAlso False.Equals(hg.TimedEvents("Nachtabsenkung")("ENABLED")), "events reloaded")
         End Using
     End Sub

@@ -62,7 +62,7 @@ Public Class RuleTests
     Public Sub TemplateNamesAndMissingTemplates()
         Assert.Equal("1_00FF", mod_HomeGearCommands.FamilyIDTypeIDString(1, 255))
         Using s As New Session
-            Dim hg = CType(GetType(frmMain).GetProperty("mHG", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(s.Main), HomegearLib.Homegear)
+            Dim hg As HomegearLib.Homegear = s.Homegear
             Assert.Equal("1_001A", mod_HomeGearCommands.GetDeviceTypeString(hg, 4))
             Assert.Equal("", mod_HomeGearCommands.GetDeviceTypeString(hg, 99))
             Ui.Settings.openHABTemplateFolder = Directory.CreateDirectory(Path.Combine(s.Folder, "oht")).FullName

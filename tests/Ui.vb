@@ -148,6 +148,15 @@ Friend Class Session
                                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The main window's connection to the server.
+    ''' </summary>
+    Public ReadOnly Property Homegear As HomegearLib.Homegear
+        Get
+            Return CType(GetType(frmMain).GetProperty("mHG", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Main), HomegearLib.Homegear)
+        End Get
+    End Property
+
     Public Function Device(ID As Integer) As IDictionary(Of String, Object)
         Return Server.Devices.FirstOrDefault(Function(d) CInt(d("ID")) = ID)
     End Function
