@@ -57,8 +57,9 @@ Public Class Server
                 Case "listDevices" : Return Devices.Select(AddressOf Describe).ToArray()
                 Case "getParamset" : Return Paramset(P)
                 Case "putParamset"
+                    Dim target = Paramset(P)
                     For Each entry In CType(P(3), IDictionary(Of String, Object))
-                        Paramset(P)(entry.Key) = entry.Value
+                        target(entry.Key) = entry.Value
                     Next
                     Changed("updateDevice", P(0), P(1), 0)
                 Case "setName"
