@@ -1,6 +1,6 @@
 ''' <summary>
-''' Sortiert die Zeilen einer ListView nach den Texten der Spalte SortColumn. Descending kehrt die
-''' Reihenfolge um, None lässt sie, wie sie ist.
+''' Sortiert die Zeilen einer ListView nach den Texten der Spalte SortColumn, Zahlen nach ihrem Wert.
+''' Descending kehrt die Reihenfolge um, None lässt sie, wie sie ist.
 ''' </summary>
 Public Class cls_ListViewColumnSorter
     Implements IComparer
@@ -12,11 +12,24 @@ Public Class cls_ListViewColumnSorter
 
         If Order = SortOrder.None Then Return 0
 
-        Dim result As Integer = String.Compare(DirectCast(x, ListViewItem).SubItems(SortColumn).Text,
-                                               DirectCast(y, ListViewItem).SubItems(SortColumn).Text, StringComparison.CurrentCultureIgnoreCase)
+        Dim a As String = ColumnText(DirectCast(x, ListViewItem)), b As String = ColumnText(DirectCast(y, ListViewItem))
+        Dim result As Integer
+        If IsNumeric(a) AndAlso IsNumeric(b) Then
+            result = CDbl(a).CompareTo(CDbl(b))
+        Else
+            result = String.Compare(a, b, StringComparison.CurrentCultureIgnoreCase)
+        End If
         If Order = SortOrder.Descending Then Return -result
         Return result
 
+    End Function
+
+    ''' <summary>
+    ''' Text der Spalte SortColumn; eine Zeile, der diese Spalte noch fehlt, gilt als leer.
+    ''' </summary>
+    Private Function ColumnText(item As ListViewItem) As String
+        If SortColumn < item.SubItems.Count Then Return item.SubItems(SortColumn).Text
+        Return ""
     End Function
 
 End Class

@@ -227,6 +227,7 @@ Public Class frmMain
                 AddlvItem(device.ID, device.Name, device.SerialNumber, device.TypeString, device.Interface.ID, rssi, roaming, device.AESActive, device.Firmware, device.AvailableFirmware, "n/a")
 
             Next
+            lvDevices.Sort()
 
 
             '' Breiten der Spalten anpassen

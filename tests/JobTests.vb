@@ -49,6 +49,17 @@ Public Class JobTests
             Ui.Run(Sub() Ui.CallProtected(lv, "OnColumnClick", New ColumnClickEventArgs(2)))
             Assert.Equal({"KEQ0234567", "LEQ0123456", "MEQ0345678", "NEQ0456789"}, column(2))
             Assert.Equal({"Address ▲"}, arrows())
+            ' Sorted by Name, a reload from the server and a refresh keep every row in order.
+            Ui.Run(Sub() Ui.CallProtected(lv, "OnColumnClick", New ColumnClickEventArgs(1)))
+            s.Device(1)("ID") = 12
+            Ui.Run(Sub() lv.Items("itm4").Selected = True)
+            Ui.Post(Sub() Ui.CallProtected(lv, "OnDoubleClick", EventArgs.Empty))
+            Ui.Input("Zentrale")
+            Ui.WaitFor(Function() s.Row(lv, "12") IsNot Nothing, "reloaded")
+            Ui.Run(Sub() s.Main.conMnuDeviceRefresh.PerformClick())
+            Assert.Equal({"Fenster Bad", "Heizung Wohnzimmer", "Licht Flur", "Zentrale"}, column(1))
+            Ui.Run(Sub() Ui.CallProtected(lv, "OnColumnClick", New ColumnClickEventArgs(0)))
+            Assert.Equal({"2", "3", "4", "12"}, column(0))
         End Using
     End Sub
 
