@@ -221,9 +221,12 @@ Public Class frmMain
 
             For Each DeviceID As Integer In mHG.Devices.Keys
                 Dim device As HomegearLib.Device = mHG.Devices(DeviceID)
-                ' Signal strength and roaming are read from channel 0 of each device.
-                Dim rssi As Integer = device.Channels(0).Variables("RSSI_DEVICE").IntegerValue
-                Dim roaming As Boolean = device.Channels(0).Config("ROAMING").BooleanValue
+                ' Signal strength and roaming are read from channel 0 of each device. A device
+                ' without either entry shows it blank.
+                Dim rssi As Integer = 0
+                Dim roaming As Boolean = False
+                If device.Channels(0).Variables.ContainsKey("RSSI_DEVICE") Then rssi = device.Channels(0).Variables("RSSI_DEVICE").IntegerValue
+                If device.Channels(0).Config.ContainsKey("ROAMING") Then roaming = device.Channels(0).Config("ROAMING").BooleanValue
                 AddlvItem(device.ID, device.Name, device.SerialNumber, device.TypeString, device.Interface.ID, rssi, roaming, device.AESActive, device.Firmware, device.AvailableFirmware, "n/a")
 
             Next
@@ -555,10 +558,13 @@ Public Class frmMain
     Private Sub HomeGearDisconnect()
 
         ' mHG is disposed before mHGServer because it was created on top of it. Both are set to
-        ' Nothing so later Nothing checks see no connection.
+        ' Nothing so later Nothing checks see no connection. mHGServer is disposed even when mHG
+        ' could not be created on it.
         If Not IsNothing(mHG) Then
             mHG.Dispose()
             mHG = Nothing
+        End If
+        If Not IsNothing(mHGServer) Then
             mHGServer.Dispose()
             mHGServer = Nothing
         End If

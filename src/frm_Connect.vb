@@ -17,7 +17,8 @@ Public Class frm_Connect
     Private Sub frm_Connect_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         If DialogResult = Windows.Forms.DialogResult.Cancel Then Exit Sub
-        ' The caller applies CInt to both ports, so the dialog stays open until both are numbers.
+        ' The caller applies CInt to both ports, so the dialog stays open until both are numbers
+        ' within its range.
         e.Cancel = True
         tbHomgearIP.Text = tbHomgearIP.Text.Trim
 
@@ -26,7 +27,7 @@ Public Class frm_Connect
             Exit Sub
         End If
 
-        If Not IsNumeric(tbHomgearPort.Text) Or Not IsNumeric(tbCallbackPort.Text) Then
+        If Not IsNumeric(tbHomgearPort.Text) Or Not IsNumeric(tbCallbackPort.Text) OrElse Math.Abs(CDbl(tbHomgearPort.Text)) > Integer.MaxValue OrElse Math.Abs(CDbl(tbCallbackPort.Text)) > Integer.MaxValue Then
             MsgBox("Ungültiger Port / Invalid port", MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "Fehler / Error")
             Exit Sub
         End If

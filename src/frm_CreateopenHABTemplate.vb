@@ -78,7 +78,10 @@ Public Class frm_CreateopenHABTemplate
                 End If
 
             Catch ex As Exception
-
+                ' A device that cannot be looked up adds no text, and is counted as one without a
+                ' template.
+                templateString = ""
+                unknownTemplates.Add(New strucUnknownItemTemplates)
             End Try
 
             ' Only non-empty results are appended, so devices without a template add no blank

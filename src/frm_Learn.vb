@@ -30,6 +30,7 @@ Public Class frm_Learn
         bPairingActive = True
 
         cmdOK.Text = "Anhalten"
+        lblLearnStatus.Text = "Anlernmodus, verbleibende Zeit:"
 
     End Sub
 
@@ -63,6 +64,11 @@ Public Class frm_Learn
             LearningStop(True)
         End If
 
+    End Sub
+
+    Private Sub frm_Learn_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Pairing still running when the dialog closes is switched off.
+        If bPairingActive Then LearningStop(False)
     End Sub
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click

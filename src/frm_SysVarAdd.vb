@@ -78,7 +78,8 @@ Public Class frm_SysVarAdd
       mSysVarInitVal = combBoolean.SelectedIndex = 0
       e.Cancel = False
     ElseIf RadioSysVarInteger.Checked Then
-      If Not IsNumeric(tbValInteger.Text) Then
+      ' A number that CInt would round beyond the 32-bit range counts as invalid too.
+      If Not IsNumeric(tbValInteger.Text) OrElse Math.Round(CDbl(tbValInteger.Text)) < Integer.MinValue OrElse Math.Round(CDbl(tbValInteger.Text)) > Integer.MaxValue Then
         MsgBox("Ungültige Ganzzahl / Invalid Integer Value", MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "Fehler / Error")
         Exit Sub
       Else

@@ -98,7 +98,8 @@ Public Class frm_SysVarEdit
             e.Cancel = False
 
         ElseIf mSysVarType = RPC.RPCVariableType.rpcInteger Then
-            If Not IsNumeric(tbNewValue.Text) Then
+            ' A number that CInt would round beyond the 32-bit range counts as invalid too.
+            If Not IsNumeric(tbNewValue.Text) OrElse Math.Round(CDbl(tbNewValue.Text)) < Integer.MinValue OrElse Math.Round(CDbl(tbNewValue.Text)) > Integer.MaxValue Then
                 MsgBox("Ungültige Ganzzahl / Invalid Integer Value", MsgBoxStyle.Critical, "Fehler / Error")
                 Exit Sub
             Else

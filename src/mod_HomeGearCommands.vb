@@ -10,12 +10,13 @@ Module mod_HomeGearCommands
         Dim SerNum As String = ""
         For Each dev As Integer In DeviceIDs
             Try
+                ' A device that cannot be looked up is skipped without a message, before its line
+                ' break is added, so the clipboard may hold fewer lines than DeviceIDs has entries.
+                Dim Serial As String = HGServer.Devices(dev).SerialNumber
                 If SerNum <> "" Then
                     SerNum &= vbNewLine
                 End If
-                ' A device that cannot be looked up is skipped without a message, so the clipboard
-                ' may hold fewer lines than DeviceIDs has entries.
-                SerNum &= HGServer.Devices(dev).SerialNumber
+                SerNum &= Serial
             Catch ex As Exception
 
             End Try
@@ -58,6 +59,7 @@ Module mod_HomeGearCommands
         frm.ShowDialog(ParentForm)
 
         If frm.DialogResult <> DialogResult.OK Then
+            frm.Dispose()
             frm = Nothing
             Exit Sub
         Else
@@ -225,6 +227,7 @@ Module mod_HomeGearCommands
             ' read here.
             Scriptfilename = frm.tbFileName.Text
             strParams = frm.tbParams.Text
+            frm.Dispose()
             Try
                 Call HGServer.RunScript(Scriptfilename, strParams)
             Catch ex As Exception
@@ -264,6 +267,7 @@ Module mod_HomeGearCommands
 
         frm.ShowDialog(ParentForm)
         If frm.DialogResult <> DialogResult.OK Then
+            frm.Dispose()
             frm = Nothing
             Exit Sub
         Else
@@ -280,6 +284,7 @@ Module mod_HomeGearCommands
             ElseIf frm.SysVarType = RPC.RPCVariableType.rpcFloat Then
                 NewSysVar = New SystemVariable(frm.SysVarName, CDbl(frm.SysVarInitValue))
             End If
+            frm.Dispose()
             frm = Nothing
             ' Reload after Add refreshes the local list so the new variable shows up.
             HGServer.SystemVariables.Add(NewSysVar)
@@ -308,6 +313,7 @@ Module mod_HomeGearCommands
         Dim frm As New frm_SysVarEdit(SysVarName, SysVarType, SysVarValue)
         frm.ShowDialog(ParentForm)
         If frm.DialogResult <> DialogResult.OK Then
+            frm.Dispose()
             frm = Nothing
             Exit Sub
         Else
@@ -322,6 +328,7 @@ Module mod_HomeGearCommands
             ElseIf frm.SysVarType = RPC.RPCVariableType.rpcFloat Then
                 HGServer.SystemVariables(SysVarID).FloatValue = CDbl(frm.NewValue)
             End If
+            frm.Dispose()
             frm = Nothing
             HGServer.SystemVariables.Reload()
         End If

@@ -24,8 +24,14 @@ Public Class JobTests
 
     <Fact>
     Public Sub DeviceList()
-        Using s As New Session
+        Using s As New Session(Connect:=False)
+            ' A device without signal and roaming entries is listed with both blank.
+            CType(CType(s.Device(3)("CHANNELS"), Object())(0), IDictionary(Of String, Object))("VALUES") = New Dictionary(Of String, Object)
+            s.Config(3, 0).Remove("ROAMING")
+            s.ConnectTo(s.Port)
             Dim lv As ListView = s.Main.lvDevices
+            Ui.WaitFor(Function() lv.Items.Count = 4 And Not s.Main.PanelWait.Visible, "connected")
+            Assert.Equal({"3", "Fenster Bad", "MEQ0345678", "HM-Sec-SC-2", "Lan-Gateway", "", "", "x", "1.0", "n/a"}, s.Row(lv, "3"))
             Assert.Equal({"1", "Heizung Wohnzimmer", "LEQ0123456", "HM-CC-RT-DN", "Lan-Gateway", "-65.0 dB", "", "x", "1.4*", "n/a"}, s.Row(lv, "1"))
             Assert.Equal({"2", "Licht Flur", "KEQ0234567", "HM-LC-Sw1-FM", "Funkmodul", "-71.0 dB", "x", "", "2.8", "n/a"}, s.Row(lv, "2"))
             Ui.Run(Sub() lv.Items.Clear())
@@ -290,6 +296,7 @@ Public Class JobTests
                                              End Sub)
                 If numeric Then
                     Assert.StartsWith("Ungültige", Ui.Message(DialogResult.OK))
+                    If TypeOf edit.Expected Is Integer Then Assert.StartsWith("Ungültige Ganzzahl", RuleTests.Refused(Of frm_SysVarEdit)(Sub(d) d.tbNewValue.Text = "3000000000"))
                     Ui.Answer(Of frm_SysVarEdit)(Sub(d)
                                                      d.tbNewValue.Text = edit.Value
                                                      d.cmdOK.PerformClick()

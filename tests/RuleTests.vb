@@ -8,7 +8,7 @@ Public Class RuleTests
     ''' <summary>
     ''' Fills the open dialog, presses OK and returns the message that refuses it.
     ''' </summary>
-    Private Shared Function Refused(Of F As Form)(Fill As Action(Of F)) As String
+    Friend Shared Function Refused(Of F As Form)(Fill As Action(Of F)) As String
         Ui.Answer(Of F)(Sub(d)
                             Fill(d)
                             Ui.Post(Sub() d.AcceptButton.PerformClick())
@@ -24,6 +24,7 @@ Public Class RuleTests
                                                                           d.tbHomgearIP.Text = "127.0.0.1"
                                                                           d.tbHomgearPort.Text = "abc"
                                                                       End Sub))
+            Assert.StartsWith("Ungültiger Port", Refused(Of frm_Connect)(Sub(d) d.tbHomgearPort.Text = "99999999999"))
             Assert.StartsWith("Ungültiger Port", Refused(Of frm_Connect)(Sub(d)
                                                                           d.tbHomgearPort.Text = "2001"
                                                                           d.tbCallbackPort.Text = ""
@@ -93,6 +94,7 @@ Public Class RuleTests
                                                                                 d.RadioSysVarInteger.Checked = True
                                                                                 d.tbValInteger.Text = "sieben"
                                                                             End Sub))
+            Assert.StartsWith("Ungültige Ganzzahl", Refused(Of frm_SysVarAdd)(Sub(d) d.tbValInteger.Text = "3000000000"))
             Assert.StartsWith("Ungültige Dezimalzahl", Refused(Of frm_SysVarAdd)(Sub(d)
                                                                                    d.RadioSysVarFloat.Checked = True
                                                                                    d.tbValFloat.Text = "zwei"
