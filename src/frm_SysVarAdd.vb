@@ -79,7 +79,7 @@ Public Class frm_SysVarAdd
       e.Cancel = False
     ElseIf RadioSysVarInteger.Checked Then
       ' A number that CInt would round beyond the 32-bit range counts as invalid too.
-      If Not IsNumeric(tbValInteger.Text) OrElse Math.Round(CDbl(tbValInteger.Text)) < Integer.MinValue OrElse Math.Round(CDbl(tbValInteger.Text)) > Integer.MaxValue Then
+      If Not IsIntegerText(tbValInteger.Text) Then
         MsgBox("Ungültige Ganzzahl / Invalid Integer Value", MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "Fehler / Error")
         Exit Sub
       Else

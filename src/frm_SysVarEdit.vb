@@ -99,7 +99,7 @@ Public Class frm_SysVarEdit
 
         ElseIf mSysVarType = RPC.RPCVariableType.rpcInteger Then
             ' A number that CInt would round beyond the 32-bit range counts as invalid too.
-            If Not IsNumeric(tbNewValue.Text) OrElse Math.Round(CDbl(tbNewValue.Text)) < Integer.MinValue OrElse Math.Round(CDbl(tbNewValue.Text)) > Integer.MaxValue Then
+            If Not IsIntegerText(tbNewValue.Text) Then
                 MsgBox("Ungültige Ganzzahl / Invalid Integer Value", MsgBoxStyle.Critical, "Fehler / Error")
                 Exit Sub
             Else

@@ -238,6 +238,15 @@ Module mod_HomeGearCommands
 
 #Region "Systemvariablen"
     ''' <summary>
+    ''' Prüft, ob CInt den Text ohne Überlauf umwandelt: IsNumeric nimmt ihn an, und auf eine ganze
+    ''' Zahl gerundet (half to even, wie CInt) liegt er im 32-Bit-Bereich.
+    ''' </summary>
+    Public Function IsIntegerText(ByVal Text As String) As Boolean
+        If Not IsNumeric(Text) Then Return False
+        Dim Value As Double = Math.Round(CDbl(Text))
+        Return Value >= Integer.MinValue And Value <= Integer.MaxValue
+    End Function
+    ''' <summary>
     ''' Erlaubt das Löschen von zuvor erzeugten Systemvariablen.
     ''' </summary>
     ''' <param name="HGServer">Instanz des Homegear-Servers mit dem interagiert werden soll.</param>

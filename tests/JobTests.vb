@@ -26,7 +26,7 @@ Public Class JobTests
     Public Sub DeviceList()
         Using s As New Session(Connect:=False)
             ' A device without signal and roaming entries is listed with both blank.
-            CType(CType(s.Device(3)("CHANNELS"), Object())(0), IDictionary(Of String, Object))("VALUES") = New Dictionary(Of String, Object)
+            s.Config(3, 0, "VALUES").Remove("RSSI_DEVICE")
             s.Config(3, 0).Remove("ROAMING")
             s.ConnectTo(s.Port)
             Dim lv As ListView = s.Main.lvDevices

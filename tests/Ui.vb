@@ -161,8 +161,8 @@ Friend Class Session
         Return Server.Devices.FirstOrDefault(Function(d) CInt(d("ID")) = ID)
     End Function
 
-    Public Function Config(ID As Integer, Channel As Integer) As IDictionary(Of String, Object)
-        Return CType(CType(Device(ID)("CHANNELS"), Object())(Channel), IDictionary(Of String, Object))("MASTER")
+    Public Function Config(ID As Integer, Channel As Integer, Optional Paramset As String = "MASTER") As IDictionary(Of String, Object)
+        Return CType(CType(Device(ID)("CHANNELS"), Object())(Channel), IDictionary(Of String, Object))(Paramset)
     End Function
 
     Public Function Row(List As ListView, Key As String) As String()
