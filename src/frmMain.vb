@@ -518,7 +518,7 @@ Public Class frmMain
         mod_HomeGearCommands.SysVarDelete(mHG, mSelectedSysVarID)
     End Sub
 
-    Private Sub conMnuValueEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMnuSysVarValueEdit.Click
+    Private Sub conMnuSysVarValueEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conMnuSysVarValueEdit.Click
         mod_HomeGearCommands.SysVarEdit(Me, mHG, mSelectedSysVarID)
     End Sub
 
@@ -578,7 +578,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' A close is refused while the wait panel is visible. Any path that ends in Me.Close, such
         ' as cancelling the connect dialog, therefore has to hide the panel first.
@@ -870,7 +870,7 @@ Public Class frmMain
     '### SECTION ListView Sortierung und Mouse Event
     '#############################################################################################
 
-    Private Sub lvFilterliste_ColumnClick( _
+    Private Sub lvDevices_ColumnClick( _
         ByVal sender As Object, _
         ByVal e As System.Windows.Forms.ColumnClickEventArgs _
         ) Handles lvDevices.ColumnClick
