@@ -434,7 +434,6 @@ Public Class frmMain
             Dim sSysVarType As String = ""
             For Each key As String In mHG.SystemVariables.Keys
                 Dim SysVar As SystemVariable = mHG.SystemVariables(key)
-                Dim sSysVarName As String = SysVar.Name
                 Dim varType As RPC.RPCVariableType = SysVar.Type
 
                 sSysVarType = ""
@@ -880,10 +879,9 @@ Public Class frmMain
             ' selben Button geklickt
             If e.Column = .SortColumn Then
                 ' Auf- oder absteigend
-                Dim blnTemp As Boolean = (.Order = SortOrder.Ascending)
                 ' Clicking the same column again flips the order. Clicking a new column always
                 ' starts ascending.
-                If blnTemp Then
+                If .Order = SortOrder.Ascending Then
                     .Order = SortOrder.Descending
                 Else
                     .Order = SortOrder.Ascending

@@ -307,19 +307,18 @@ Module mod_HomeGearCommands
     ''' <param name="HGServer">Instanz des Homegear-Servers mit dem interagiert werden soll.</param>
     ''' <param name="SysVarID">Interne Id der Systemvariable</param>
     Public Sub SysVarEdit(ByRef ParentForm As Form, ByRef HGServer As Homegear, ByVal SysVarID As String)
-        Dim SysVarName As String = SysVarID
         Dim SysVarType As RPC.RPCVariableType = Nothing
         Dim SysVarValue As Object = Nothing
         ' The current value is read through the accessor that matches the stored type, so the edit
         ' form receives a value of the right kind.
-        SysVarType = HGServer.SystemVariables(SysVarName).Type
+        SysVarType = HGServer.SystemVariables(SysVarID).Type
         Select Case SysVarType
-            Case RPC.RPCVariableType.rpcString : SysVarValue = HGServer.SystemVariables(SysVarName).StringValue
-            Case RPC.RPCVariableType.rpcBoolean : SysVarValue = HGServer.SystemVariables(SysVarName).BooleanValue
-            Case RPC.RPCVariableType.rpcInteger : SysVarValue = HGServer.SystemVariables(SysVarName).IntegerValue
-            Case RPC.RPCVariableType.rpcFloat : SysVarValue = HGServer.SystemVariables(SysVarName).FloatValue
+            Case RPC.RPCVariableType.rpcString : SysVarValue = HGServer.SystemVariables(SysVarID).StringValue
+            Case RPC.RPCVariableType.rpcBoolean : SysVarValue = HGServer.SystemVariables(SysVarID).BooleanValue
+            Case RPC.RPCVariableType.rpcInteger : SysVarValue = HGServer.SystemVariables(SysVarID).IntegerValue
+            Case RPC.RPCVariableType.rpcFloat : SysVarValue = HGServer.SystemVariables(SysVarID).FloatValue
         End Select
-        Dim frm As New frm_SysVarEdit(SysVarName, SysVarType, SysVarValue)
+        Dim frm As New frm_SysVarEdit(SysVarID, SysVarType, SysVarValue)
         frm.ShowDialog(ParentForm)
         If frm.DialogResult <> DialogResult.OK Then
             frm.Dispose()
