@@ -9,21 +9,21 @@ Public Class frm_CreateopenHABTemplate
     ''' <summary>
     ''' Device-IDs
     ''' </summary>
-    Private mDeviceID As List(Of Integer)
+    Private mDeviceIDs As List(Of Integer)
 
     ''' <summary>
     ''' Neuer Konstruktor
     ''' </summary>
     ''' <param name="HGServer">Server-Instanz</param>
-    ''' <param name="DeviceID">Device-ID</param>
-    Public Sub New(ByRef HGServer As Homegear, ByVal DeviceID As List(Of Integer))
+    ''' <param name="DeviceIDs">Device-IDs</param>
+    Public Sub New(ByRef HGServer As Homegear, ByVal DeviceIDs As List(Of Integer))
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
         mHGServer = HGServer
-        mDeviceID = DeviceID
+        mDeviceIDs = DeviceIDs
         InitForm()
     End Sub
 
@@ -59,7 +59,7 @@ Public Class frm_CreateopenHABTemplate
         Dim DeviceSerialNumber As String
         Dim templateString As String = ""
 
-        For Each DeviceID As Integer In mDeviceID
+        For Each DeviceID As Integer In mDeviceIDs
             Try
                 templateString = GetopenHABItemTemplatetext(mHGServer, DeviceID)
                 DeviceSerialNumber = mHGServer.Devices(DeviceID).SerialNumber.ToString
@@ -101,7 +101,7 @@ Public Class frm_CreateopenHABTemplate
         If unknownTemplates.Count > 0 Then
             ' When no selected device has a template there is nothing to show, so the dialog
             ' closes itself; the warning below is still shown afterwards.
-            If unknownTemplates.Count = mDeviceID.Count Then
+            If unknownTemplates.Count = mDeviceIDs.Count Then
                 Me.Hide()
                 Me.Close()
             End If

@@ -106,12 +106,12 @@ Module mod_openHABTemplateFiles
     ''' </summary>
     ''' <param name="ParentForm">Das aufrufende Fenster.</param>
     ''' <param name="HGServer">Das homegeart RPC Objekt.</param>
-    ''' <param name="DeviceID">Die Geräte-IDs.</param>
-    Public Sub ShowopenHABItemDefinition(ByRef ParentForm As Form, ByRef HGServer As Homegear, ByVal DeviceID As List(Of Integer))
+    ''' <param name="DeviceIDs">Die Geräte-IDs.</param>
+    Public Sub ShowopenHABItemDefinition(ByRef ParentForm As Form, ByRef HGServer As Homegear, ByVal DeviceIDs As List(Of Integer))
 
         ' Only Nothing is rejected here. An empty list is still passed to the dialog.
-        If IsNothing(DeviceID) Then Exit Sub
-        Dim frm As New frm_CreateopenHABTemplate(HGServer, DeviceID)
+        If IsNothing(DeviceIDs) Then Exit Sub
+        Dim frm As New frm_CreateopenHABTemplate(HGServer, DeviceIDs)
         frm.ShowDialog(ParentForm)
         frm.Dispose()
     End Sub
