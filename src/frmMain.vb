@@ -57,7 +57,7 @@ Public Class frmMain
             ' The panel is hidden before the dialog opens, because cancelling the dialog calls
             ' Me.Close, and FormClosing would refuse that while the panel is visible.
             PanelWaitHide()
-            MsgBox("Fehler beim Verbindungsaufbau: " & ex.Message.ToString, MsgBoxStyle.Critical, "Verbindungsfehler")
+            MsgBox("Fehler beim Verbindungsaufbau: " & ex.Message, MsgBoxStyle.Critical, "Verbindungsfehler")
             ShowDlgConnect()
             Exit Sub
         End Try
@@ -608,7 +608,7 @@ Public Class frmMain
             ' ClickOnce. The "asm" prefix marks the assembly version used as the fallback.
             sVersion = "V" & My.Application.Deployment.CurrentVersion.ToString
         Catch ex As Exception
-            sVersion = "asm" & Application.ProductVersion.ToString
+            sVersion = "asm" & Application.ProductVersion
         End Try
 
         Return sVersion

@@ -91,7 +91,7 @@ Module mod_HomeGearCommands
             Try
                 Call HGServer.Devices.Add(Address)
             Catch ex As Exception
-                MsgBox("Fehler beim Versuch, das Gerät mit der Adresse '" & Address & "' anzulernen: " & ex.Message.ToString, MsgBoxStyle.Critical, "Fehler")
+                MsgBox("Fehler beim Versuch, das Gerät mit der Adresse '" & Address & "' anzulernen: " & ex.Message, MsgBoxStyle.Critical, "Fehler")
             End Try
         End If
 
@@ -145,7 +145,7 @@ Module mod_HomeGearCommands
             HGServer.Devices(DeviceID).Channels(0).Config("ROAMING").BooleanValue = Not HGServer.Devices(DeviceID).Channels(0).Config("ROAMING").BooleanValue
             Call HGServer.Devices(DeviceID).Channels(0).Config.Put()
         Catch ex As Exception
-            MsgBox("Fehler beim Versuch, die Roaming-Eigenschaft des Gerätes zu ändern: " & ex.Message.ToString, MsgBoxStyle.Critical, "Fehler")
+            MsgBox("Fehler beim Versuch, die Roaming-Eigenschaft des Gerätes zu ändern: " & ex.Message, MsgBoxStyle.Critical, "Fehler")
         End Try
     End Sub
     ''' <summary>
@@ -160,7 +160,7 @@ Module mod_HomeGearCommands
             HGServer.Devices(DeviceID).Channels(ChannelID).Config("AES_ACTIVE").BooleanValue = Not HGServer.Devices(DeviceID).Channels(ChannelID).Config("AES_ACTIVE").BooleanValue
             Call HGServer.Devices(DeviceID).Channels(ChannelID).Config.Put()
         Catch ex As Exception
-            MsgBox("Fehler beim Versuch, die AES-Eigenschaft des Gerätekanals " & ChannelID & " zu ändern: " & ex.Message.ToString, MsgBoxStyle.Critical, "Fehler")
+            MsgBox("Fehler beim Versuch, die AES-Eigenschaft des Gerätekanals " & ChannelID & " zu ändern: " & ex.Message, MsgBoxStyle.Critical, "Fehler")
         End Try
     End Sub
     ''' <summary>
@@ -181,7 +181,7 @@ Module mod_HomeGearCommands
         Try
             HGServer.Devices(DeviceID).Reset()
         Catch ex As Exception
-            MsgBox("Fehler beim Zurücksetzen: " & ex.Message.ToString, MsgBoxStyle.Critical, "Fehler")
+            MsgBox("Fehler beim Zurücksetzen: " & ex.Message, MsgBoxStyle.Critical, "Fehler")
             Exit Sub
         End Try
         MsgBox("Gerät wurde in den Werkzustand zurückgesetzt.", MsgBoxStyle.Information, "Gerät zurückgesetzt")
@@ -201,7 +201,7 @@ Module mod_HomeGearCommands
         Try
             HGServer.Devices(DeviceID).Unpair()
         Catch ex As Exception
-            MsgBox("Fehler beim Zurücksetzen: " & ex.Message.ToString, MsgBoxStyle.Critical, "Fehler")
+            MsgBox("Fehler beim Zurücksetzen: " & ex.Message, MsgBoxStyle.Critical, "Fehler")
             Exit Sub
         End Try
         MsgBox("Gerät wurde abgelernt.", MsgBoxStyle.Information, "Gerät abgelernt")
@@ -231,7 +231,7 @@ Module mod_HomeGearCommands
             Try
                 Call HGServer.RunScript(Scriptfilename, strParams)
             Catch ex As Exception
-                MsgBox("Fehler bei Scriptausführung: " & ex.Message.ToString, MsgBoxStyle.Critical, "Fehler")
+                MsgBox("Fehler bei Scriptausführung: " & ex.Message, MsgBoxStyle.Critical, "Fehler")
             End Try
         End If
     End Sub

@@ -30,7 +30,7 @@ Module mod_openHABTemplateFiles
                     Exit Sub
                 End If
             Catch ex As Exception
-                MsgBox("Fehler bei Prüfung des Ordners '" & folder & "': " & ex.Message.ToString, MsgBoxStyle.Critical, "Fehler")
+                MsgBox("Fehler bei Prüfung des Ordners '" & folder & "': " & ex.Message, MsgBoxStyle.Critical, "Fehler")
                 Exit Sub
             End Try
             'folder ist ok, sichern
